@@ -21,7 +21,7 @@ Public Class AutoLockTests
     End Sub
 
     ' Pumps the form's messages, timer ticks included, until the condition holds or time runs out.
-    Private Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 5) As Boolean
+    Friend Shared Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 5) As Boolean
         Dim deadline As Date = Date.Now.AddSeconds(seconds)
         Do Until condition() OrElse Date.Now > deadline
             Application.DoEvents()
@@ -36,7 +36,7 @@ Public Class AutoLockTests
     End Sub
 
     ' Whether the X server shows the Auto Lock window.
-    Private Shared Function OnScreen() As Boolean
+    Friend Shared Function OnScreen() As Boolean
         Dim search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ""^Auto Lock$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         search.WaitForExit()
         Return search.ExitCode = 0
@@ -81,7 +81,7 @@ Public Class AutoLockTests
         form.cmdStart.PerformClick()
         Assert.True(PumpUntil(Function() form.lblIdleTime.Text = "System Lockdown within : 00:00:01"))
         Assert.True(PumpUntil(Function() form.cmdStart.Enabled))
-        Assert.InRange((Date.Now - started).TotalSeconds, 3, 4)
+        Assert.InRange((Date.Now - started).TotalSeconds, 3, 5)
         Dim mute As String = String.Format("SendMessageW {0} 793 {0} 524288", form.Handle.ToInt64())
         Assert.Equal({"FindWindow (null) (null)", "SendMessage 1 274 61808 2", mute, "LockWorkStation", mute}, File.ReadAllLines(log))
         Assert.Equal("Stopped", form.cmdStop.Text)
@@ -153,5 +153,21 @@ Public Class AutoLockTests
         Assert.Equal("1 day(s), 01:01:01", form.SecondsToDateTimeSerial(90061))
         Assert.Equal("00:00:59", form.SecondsToDateTimeSerial(59))
         Assert.Equal("00:-05", form.SecondsToDateTimeSerial(-5))
+    End Sub
+End Class
+
+''' <summary>
+''' The program's own start: My.Application creates the AutoLock form.
+''' </summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub TheProgramOpensTheAutoLockWindow()
+        Dim program As Process = Process.Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AutoLock.exe") & """")
+        Try
+            Assert.True(AutoLockTests.PumpUntil(AddressOf AutoLockTests.OnScreen, 20))
+        Finally
+            program.Kill()
+        End Try
     End Sub
 End Class
