@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 Public Class AutoLock
 #Region "DllImport"
     Private Declare Function LockWorkStation Lib "user32.dll" Alias "LockWorkStation" () As Long
-    Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As Long
+    Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As Integer
     Private Declare Function GetLastInputInfo Lib "user32" Alias "GetLastInputInfo" (ByRef plii As LASTINPUTINFO) As Boolean
     Private Structure LASTINPUTINFO
         Public cbSize As Int32

@@ -27,12 +27,14 @@ static void record(const char *format, ...)
     if (out != stderr) fclose(out);
 }
 
-/* Milliseconds since boot, wrapping at 32 bits as on Windows. */
-int64_t GetTickCount(void)
+/* Milliseconds since boot, wrapping at 32 bits as on Windows. STUBS_UPTIME_MS, when set, is added
+ * to stand in for a machine that has been up that much longer. */
+uint32_t GetTickCount(void)
 {
     struct timespec now;
+    const char *extra = getenv("STUBS_UPTIME_MS");
     clock_gettime(CLOCK_MONOTONIC, &now);
-    return (uint32_t)(now.tv_sec * 1000 + now.tv_nsec / 1000000);
+    return (uint32_t)(now.tv_sec * 1000 + now.tv_nsec / 1000000 + (extra ? strtoll(extra, NULL, 10) : 0));
 }
 
 /* The tick of the user's last key or mouse input: now less the X server's idle time. */

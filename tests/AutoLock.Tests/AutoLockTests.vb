@@ -60,8 +60,12 @@ Public Class AutoLockTests
         Assert.Equal("Click on Start to initialize System Lockdown.", form.lblIdleTime.Text)
     End Sub
 
-    <Fact>
-    Public Sub IfIdleCountsDownFromTheLastInputAndRestartsOnInput()
+    ' The second case is a machine up for more than 24.9 days, when the tick count passes 2^31 ms.
+    <Theory>
+    <InlineData("0")>
+    <InlineData("2147483648")>
+    Public Sub IfIdleCountsDownFromTheLastInputAndRestartsOnInput(ByVal uptime As String)
+        Environment.SetEnvironmentVariable("STUBS_UPTIME_MS", uptime)
         form.NumericUpDownSS.Value = 30
         MoveMouse()
         form.cmdStart.PerformClick()
