@@ -373,7 +373,7 @@ Public Class AutoLock
     ''' This handles Click rather than CheckedChanged, so the mute and screen-off defaults are only
     ''' forced when the user picks None.
     ''' </summary>
-    Private Sub radioNone_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radioNone.Click
+    Private Sub radioNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radioNone.Click
         chkMute.Checked = False
         chkScreenOff.Checked = True
         headerMessage = "Screen Off within : "
