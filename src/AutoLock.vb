@@ -23,10 +23,7 @@ Public Class AutoLock
 #Region "Screen Off code"
 
         Public Sub TurnOffLCD()
-            Dim result As Integer
-
-            result = 0
-            result = SendMessage(FindWindow(Nothing, Nothing).ToInt32(), _
+            SendMessage(FindWindow(Nothing, Nothing).ToInt32(), _
             WM_SYSCOMMAND, SC_MONITORPOWER, _
             MONITOR_OFF)
 
@@ -57,7 +54,7 @@ Public Class AutoLock
 
 #End Region
 
-    Dim fixedTime As Integer = Int(0)
+    Dim fixedTime As Integer = 0
 
 #Region "Date Time Conversion"
 
@@ -243,10 +240,10 @@ Public Class AutoLock
             ' Each tick adds one and the interval is 100 ms, so ten ticks make a second. For
             ' example, 600 ticks count as 60 s of forced time.
             fixedTime = fixedTime + 1
-            lblIdleTime.Text = headerMessage & SecondsToDateTimeSerial(Time - (FormatNumber(Int(fixedTime) / 10, 0)))
+            lblIdleTime.Text = headerMessage & SecondsToDateTimeSerial(Time - (FormatNumber(fixedTime / 10, 0)))
             lblIdleTime.Refresh()
 
-            If CDbl(FormatNumber(Int(fixedTime) / 10, 2)) > Time Then
+            If CDbl(FormatNumber(fixedTime / 10, 2)) > Time Then
                 If radioLock.Checked = True Then
                     TimerLock.Enabled = False
                     If chkScreenOff.Checked Then TurnOffLCD() 'Call Screen off function
@@ -297,7 +294,7 @@ Public Class AutoLock
         ' 100 ms.
         TimerLock.Interval = 100
         ' The forced count restarts from zero on every Start.
-        fixedTime = Int(0)
+        fixedTime = 0
         TimerLock.Enabled = True
         ' Every option is locked while running, because each tick reads the mode, the action and
         ' the time afresh.
@@ -330,7 +327,7 @@ Public Class AutoLock
     ''' </summary>
     Private Sub StopPerformClick()
         TimerLock.Enabled = False
-        fixedTime = Int(0)
+        fixedTime = 0
         cmdStart.Text = "Start"
         cmdStop.Text = "Stopped"
         cmdStart.Enabled = True
